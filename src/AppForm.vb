@@ -38,7 +38,7 @@ Public Class AppForm
     Private Sub AppForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Try
             activeRichTextBox = WinformRichTextBox
-            LogRichTextBox.Text = ReadTextLines("Log.txt")
+            LogRichTextBox.Text = ReadTextLines(sAppPath + "\Log.txt")
 
             With MyRibbonUserControl
                 ' Takes the ribbon's own minimized state as the starting value; only the property
