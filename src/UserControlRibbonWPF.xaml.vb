@@ -57,6 +57,7 @@ Public Class UserControlRibbonWPF
     End Sub
 
     Private Sub Open_Click(sender As Object, e As RoutedEventArgs) Handles Open.Click
+        If activeRichTextBox Is Nothing Then Exit Sub
         Dim OpenDialog As New OpenFileDialog
         OpenDialog.Filter = "RTF Files (*.rtf)|*.rtf|All Files(*.*)|*.*"
         OpenDialog.FilterIndex = 1
@@ -95,7 +96,7 @@ Public Class UserControlRibbonWPF
 
         ' Freshly loaded content counts as unchanged.
         activeRichTextBox.Modified = False
-        OpenDialog.Title = "Editor: " + fileName.ToString()
+        AppForm.Text = "Editor: " + fileName.ToString()
     End Sub
     Private Sub Save_Click(sender As Object, e As RoutedEventArgs) Handles Save.Click
         MsgBox("Save dummy")
@@ -107,6 +108,7 @@ Public Class UserControlRibbonWPF
     ''' only.
     ''' </summary>
     Private Sub SaveAs_Click(sender As Object, e As RoutedEventArgs) Handles SaveAs.Click
+        If activeRichTextBox Is Nothing Then Exit Sub
         Dim SaveDialog As New SaveFileDialog
         SaveDialog.Filter = "RTF Files (*.rtf)|*.rtf|All Files(*.*)|*.*"
         SaveDialog.FilterIndex = 1
@@ -133,7 +135,7 @@ Public Class UserControlRibbonWPF
 
         ' The just-written content counts as unchanged.
         activeRichTextBox.Modified = False
-        SaveDialog.Title = "Editor: " + fileName.ToString()
+        AppForm.Text = "Editor: " + fileName.ToString()
     End Sub
     Private Sub SearchRibbonButton_Click(sender As Object, e As RoutedEventArgs) Handles SearchRibbonButton.Click
         If Not (activeRichTextBox Is Nothing) Then
@@ -143,10 +145,11 @@ Public Class UserControlRibbonWPF
             Dim iTotal As Integer
             ' Searches from every character position in turn with whole-word matching. Each match
             ' found is selected and recoloured red on yellow.
-            For i As Integer = 1 To activeRichTextBox.TextLength
-                activeRichTextBox.Find(strContent.Trim(), i, RichTextBoxFinds.WholeWord)
-                activeRichTextBox.SelectionColor = Color.Red
-                activeRichTextBox.SelectionBackColor = Color.Yellow
+            For i As Integer = 0 To activeRichTextBox.TextLength
+                If activeRichTextBox.Find(strContent.Trim(), i, RichTextBoxFinds.WholeWord) >= 0 Then
+                    activeRichTextBox.SelectionColor = Color.Red
+                    activeRichTextBox.SelectionBackColor = Color.Yellow
+                End If
             Next
             Dim ipos As Integer
             ' Splits on single spaces only, so words next to line breaks or punctuation stay
@@ -212,6 +215,8 @@ Public Class UserControlRibbonWPF
         End If
         If Not activeRichTextBox Is Nothing Then
             Dim activefont As System.Drawing.Font = activeRichTextBox.SelectionFont
+            ' A selection that mixes fonts has no single SelectionFont and is left as it is.
+            If activefont Is Nothing Then Exit Sub
             Dim newStyle As System.Drawing.FontStyle = System.Drawing.FontStyle.Regular
             If activefont.Bold = False Then
                 newStyle = newStyle Or System.Drawing.FontStyle.Bold
@@ -236,6 +241,7 @@ Public Class UserControlRibbonWPF
         End If
         If Not activeRichTextBox Is Nothing Then
             Dim activefont As System.Drawing.Font = activeRichTextBox.SelectionFont
+            If activefont Is Nothing Then Exit Sub
             Dim newStyle As System.Drawing.FontStyle = System.Drawing.FontStyle.Regular
             If activefont.Italic = False Then
                 newStyle = newStyle Or System.Drawing.FontStyle.Italic
@@ -261,6 +267,7 @@ Public Class UserControlRibbonWPF
         End If
         If Not activeRichTextBox Is Nothing Then
             Dim activefont As System.Drawing.Font = activeRichTextBox.SelectionFont
+            If activefont Is Nothing Then Exit Sub
             Dim newStyle As System.Drawing.FontStyle = System.Drawing.FontStyle.Regular
             If activefont.Underline = False Then
                 newStyle = newStyle Or System.Drawing.FontStyle.Underline
@@ -353,6 +360,7 @@ Public Class UserControlRibbonWPF
     ''' </summary>
     Private Sub BulletsRibbonButton_Click(sender As Object, e As RoutedEventArgs) Handles BulletsRibbonButton.Click
         'Optional Hanging Indent By Bullets. 
+        If activeRichTextBox Is Nothing Then Exit Sub
         If activeRichTextBox.BulletIndent = 15 Then
             activeRichTextBox.BulletIndent = 0
             activeRichTextBox.SelectionBullet = False
