@@ -15,25 +15,25 @@ Public Class UserControlRibbonWPF
         ' Menu and quick-access items raise ApplicationCommands. These bindings route them to the
         ' same handlers that the Editor tab buttons reach through Handles. Print and Close exist
         ' only as commands.
-        Dim commandBinding8 As New CommandBinding(ApplicationCommands.[New])
-        AddHandler commandBinding8.Executed, AddressOf New_Click
-        Me.CommandBindings.Add(commandBinding8)
+        Dim newBinding As New CommandBinding(ApplicationCommands.[New])
+        AddHandler newBinding.Executed, AddressOf New_Click
+        Me.CommandBindings.Add(newBinding)
 
-        Dim commandBinding1 As New CommandBinding(ApplicationCommands.Open)
-        AddHandler commandBinding1.Executed, AddressOf Open_Click
-        Me.CommandBindings.Add(commandBinding1)
+        Dim openBinding As New CommandBinding(ApplicationCommands.Open)
+        AddHandler openBinding.Executed, AddressOf Open_Click
+        Me.CommandBindings.Add(openBinding)
 #Region "Das funktioniert mit der App-Ribbon"
-        Dim commandBinding5 As New CommandBinding(ApplicationCommands.Close)
-        AddHandler commandBinding5.Executed, AddressOf CloseCommand
-        Me.CommandBindings.Add(commandBinding5)
+        Dim closeBinding As New CommandBinding(ApplicationCommands.Close)
+        AddHandler closeBinding.Executed, AddressOf CloseCommand
+        Me.CommandBindings.Add(closeBinding)
 
-        Dim commandBinding6 As New CommandBinding(ApplicationCommands.Print)
-        AddHandler commandBinding6.Executed, AddressOf PrintCommand
-        Me.CommandBindings.Add(commandBinding6)
+        Dim printBinding As New CommandBinding(ApplicationCommands.Print)
+        AddHandler printBinding.Executed, AddressOf PrintCommand
+        Me.CommandBindings.Add(printBinding)
 
-        Dim commandBinding4 As New CommandBinding(ApplicationCommands.SaveAs)
-        AddHandler commandBinding4.Executed, AddressOf SaveAs_Click
-        Me.CommandBindings.Add(commandBinding4)
+        Dim saveAsBinding As New CommandBinding(ApplicationCommands.SaveAs)
+        AddHandler saveAsBinding.Executed, AddressOf SaveAs_Click
+        Me.CommandBindings.Add(saveAsBinding)
 #End Region
     End Sub
 
