@@ -66,7 +66,7 @@ Public Class AppForm
         ' Set the active control
         activeRichTextBox = sender
     End Sub
-    Private Sub LinkRibbonButton_Click(sender As Object, e As LinkClickedEventArgs) Handles WinformRichTextBox.LinkClicked
+    Private Sub WinformRichTextBox_LinkClicked(sender As Object, e As LinkClickedEventArgs) Handles WinformRichTextBox.LinkClicked
         ' Nothing is opened until some box has been made active; the link text goes to the shell's
         ' default handler.
         If activeRichTextBox Is Nothing Then Exit Sub
