@@ -432,7 +432,7 @@ Public Class UserControlRibbonWPF
     ''' The picture is inserted by placing the bitmap on the system clipboard and pasting. Whatever
     ''' the clipboard held before is replaced.
     ''' </summary>
-    Private Sub GraphicAlignRibbonButton_Click(sender As Object, e As RoutedEventArgs) Handles GraphicAlignRibbonButton.Click
+    Private Sub PictureRibbonButton_Click(sender As Object, e As RoutedEventArgs) Handles PictureRibbonButton.Click
         Try
             If Not activeRichTextBox Is Nothing Then
                 Using fileBrowser As OpenFileDialog = New OpenFileDialog()
