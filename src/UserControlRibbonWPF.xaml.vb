@@ -72,7 +72,7 @@ Public Class UserControlRibbonWPF
         If OpenDialog.FileName = "" Then
             Exit Sub
         End If
-        Dim Extension As [String] = System.IO.Path.GetExtension(OpenDialog.FileName)
+        Dim Extension As String = System.IO.Path.GetExtension(OpenDialog.FileName)
         ' Upper-casing makes ".rtf", ".Rtf" and ".RTF" all load as rich text. Any other extension,
         ' or none, is read as plain text.
         Extension = Extension.ToUpper()
@@ -92,11 +92,9 @@ Public Class UserControlRibbonWPF
             activeRichTextBox.SelectionLength = 0
         End If
 
-        Dim fileName As String = OpenDialog.FileName
-
         ' Freshly loaded content counts as unchanged.
         activeRichTextBox.Modified = False
-        AppForm.Text = "Editor: " + fileName.ToString()
+        AppForm.Text = "Editor: " + OpenDialog.FileName
     End Sub
     Private Sub Save_Click(sender As Object, e As RoutedEventArgs) Handles Save.Click
         MsgBox("Save dummy")
@@ -116,7 +114,7 @@ Public Class UserControlRibbonWPF
         If SaveDialog.FileName = "" Then
             Exit Sub
         End If
-        Dim Extension As [String] = System.IO.Path.GetExtension(SaveDialog.FileName)
+        Dim Extension As String = System.IO.Path.GetExtension(SaveDialog.FileName)
         Extension = Extension.ToUpper()
         If Extension = ".RTF" Then
             activeRichTextBox.SaveFile(SaveDialog.FileName, RichTextBoxStreamType.RichText)
@@ -131,11 +129,9 @@ Public Class UserControlRibbonWPF
             activeRichTextBox.SelectionLength = 0
         End If
 
-        Dim fileName As String = SaveDialog.FileName
-
         ' The just-written content counts as unchanged.
         activeRichTextBox.Modified = False
-        AppForm.Text = "Editor: " + fileName.ToString()
+        AppForm.Text = "Editor: " + SaveDialog.FileName
     End Sub
     Private Sub SearchRibbonButton_Click(sender As Object, e As RoutedEventArgs) Handles SearchRibbonButton.Click
         If Not (activeRichTextBox Is Nothing) Then
@@ -440,10 +436,8 @@ Public Class UserControlRibbonWPF
                     fileBrowser.Filter = "Image Files(*.jpg; *.jpeg; *.gif; *.png; *.bmp)|*.jpg; *.jpeg; *.gif; *.png; *.bmp"
 
                     If fileBrowser.ShowDialog() = DialogResult.OK Then
-                        Dim strFileName As String = fileBrowser.FileName  'you get the path
-
                         'get the image from path into bitmap:
-                        Dim bmp1 As Bitmap = New Bitmap(strFileName)
+                        Dim bmp1 As Bitmap = New Bitmap(fileBrowser.FileName)
                         ' Paste takes the bitmap from the clipboard and inserts it at the caret,
                         ' replacing any selection.
                         System.Windows.Clipboard.SetDataObject(bmp1)
